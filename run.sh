@@ -22,7 +22,9 @@ psql_pg() { su postgres -c "psql -qtAX $*"; }
 [ "$(psql_pg "-c \"SELECT 1 FROM pg_database WHERE datname='$DB'\"")" = 1 ] ||
     psql_pg "-c \"CREATE DATABASE $DB OWNER mt1218\""
 export PGPASSWORD=mt1218
-psql -q -h localhost -U mt1218 -d "$DB" -v ON_ERROR_STOP=1 -f src/DB/schema.sql -f stubs/sample_data.sql
+psql_db() { psql -qtAX -h localhost -U mt1218 -d "$DB" -v ON_ERROR_STOP=1 "$@"; }
+psql_db -f src/DB/schema.sql
+[ "$(psql_db -c 'SELECT count(*) FROM m_tenpo')" != 0 ] || psql_db -f stubs/sample_data.sql
 
 export MONO_IOMAP=all
 xrun() { if [ -n "${DISPLAY:-}" ]; then "$@"; else xvfb-run -a -s "-screen 0 1280x1024x24" "$@"; fi; }
