@@ -2268,6 +2268,7 @@ e_Ret:
             Else
                 Call mrsSYOHN.KeyAction(MKeyAction.CurrentCellSave)
                 If mrsSYOHN.ActiveCellKey = "JAN" Then
+                    If mrsSYOHN(intReset, "JAN").Text <> Nothing Then 商品検索 = Mid((mrsSYOHN(intReset, "JAN").Text), 1, F担当)
                     If fnc商品検索(商品検索, sender) Then
                         'Added 2014-09-23 機種変更に伴うGRID変更対応 identify by 20140923
                         mrsSYOHN.AllowUserToAddMRows = True
