@@ -266,9 +266,19 @@ Namespace GrapeCity.Win.ElTabelle
             If Not mblnNoLeave AndAlso columnIndex >= 0 AndAlso rowIndex >= 0 AndAlso CurrentCellAddress.X >= 0 AndAlso CurrentCellAddress <> New Point(columnIndex, rowIndex) Then
                 If Not fncCanActivate(rowIndex, columnIndex) Then Return False
                 subSave()
+                Dim blnFocus As Boolean = ContainsFocus
                 Dim e As New MLeaveCellEventArgs()
                 RaiseEvent LeaveCell(Me, e)
-                If e.Cancel Then Return False
+                ' A message box shown by the handler takes the focus; on Mono it does not come back.
+                If blnFocus AndAlso Not ContainsFocus Then Focus()
+                If e.Cancel Then
+                    If IsCurrentCellInEditMode AndAlso TypeOf EditingControl Is TextBox Then
+                        If HighlightEditText Then CType(EditingControl, TextBox).SelectAll()
+                    Else
+                        BeginEdit(True)
+                    End If
+                    Return False
+                End If
             End If
             Return MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick)
         End Function
@@ -281,6 +291,16 @@ Namespace GrapeCity.Win.ElTabelle
             If Not ContainsFocus Then Return False
             Return MyBase.BeginEdit(selectAll OrElse HighlightEditText)
         End Function
+
+        ''' <summary>
+        ''' Mono's edit box does not take the column's MaxInputLength by itself.
+        ''' </summary>
+        Protected Overrides Sub OnEditingControlShowing(ByVal e As DataGridViewEditingControlShowingEventArgs)
+            If TypeOf e.Control Is TextBox AndAlso TypeOf CurrentCell Is DataGridViewTextBoxCell Then
+                CType(e.Control, TextBox).MaxLength = CType(CurrentCell, DataGridViewTextBoxCell).MaxInputLength
+            End If
+            MyBase.OnEditingControlShowing(e)
+        End Sub
 
         ''' <summary>
         ''' While ProcessCmdKey raises KeyDown, the DataGridView's own action for the key is not run.
