@@ -184,7 +184,7 @@ Namespace GrapeCity.Win.ElTabelle
                     cell.Value = Nothing
                 Next
             Next
-            If IsCurrentCellInEditMode Then RefreshEdit()
+            If EditingControl IsNot Nothing Then RefreshEdit()
         End Sub
 
         Public Sub KeyAction(ByVal action As MKeyAction)
@@ -235,7 +235,7 @@ Namespace GrapeCity.Win.ElTabelle
         ''' there is none.
         ''' </summary>
         Private Function fncNextCell(ByVal intRow As Integer, ByVal intCol As Integer) As Point
-            For intR As Integer = intRow To Rows.Count - 1
+            For intR As Integer = Math.Max(intRow, 0) To Rows.Count - 1
                 For intC As Integer = If(intR = intRow, intCol, 0) To Columns.Count - 1
                     If fncCanActivate(intR, intC) Then Return New Point(intC, intR)
                 Next
@@ -253,7 +253,7 @@ Namespace GrapeCity.Win.ElTabelle
         End Function
 
         Private Sub subMoveTo(ByVal pt As Point)
-            If pt.X >= 0 Then
+            If pt.X >= 0 AndAlso CurrentCellAddress.X >= 0 Then
                 CurrentCell = Rows(pt.Y).Cells(pt.X)
             End If
         End Sub

@@ -42,7 +42,7 @@ Namespace GrapeCity.Win.ElTabelle
                 mSheet.subMakeRow(mintRow)
                 Cell.Value = value
                 ' A cell being edited shows the new value in its edit box too.
-                If mSheet.IsCurrentCellInEditMode AndAlso mSheet.CurrentCellAddress = New Point(mintCol, mintRow) Then
+                If mSheet.EditingControl IsNot Nothing AndAlso mSheet.CurrentCellAddress = New Point(mintCol, mintRow) Then
                     mSheet.RefreshEdit()
                 End If
             End Set
