@@ -21,7 +21,7 @@ psql_pg() { su postgres -c "psql -qtAX $*"; }
     psql_pg "-c \"CREATE ROLE mt1218 LOGIN PASSWORD 'mt1218'\""
 [ "$(psql_pg "-c \"SELECT 1 FROM pg_database WHERE datname='$DB'\"")" = 1 ] ||
     psql_pg "-c \"CREATE DATABASE $DB OWNER mt1218\""
-export PGPASSWORD=mt1218
+export PGPASSWORD=mt1218 PGOPTIONS="-c client_min_messages=warning"
 psql_db() { psql -qtAX -h localhost -U mt1218 -d "$DB" -v ON_ERROR_STOP=1 "$@"; }
 psql_db -f src/DB/schema.sql
 [ "$(psql_db -c 'SELECT count(*) FROM m_tenpo')" != 0 ] || psql_db -f stubs/sample_data.sql

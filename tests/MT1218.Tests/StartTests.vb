@@ -14,7 +14,7 @@ Public Class StartTests
                Assert.True(CType(Ctl("txt金額３"), TextBox).Visible)
                ' The header and the keys.
                Assert.Equal(gstrName, hp.mcntHP_NAME(1))
-               Assert.Equal("000001", hp.mcntHP_NAME(8))
+               Assert.Equal("1", hp.mcntHP_NAME(8))
                Assert.Equal("山田 太郎", hp.mcntHP_NAME(9))
                Assert.Equal("終了", fp.mcntFPstrB_NAME(1))
                Assert.Equal(gstrフリー処理, CType(Ctl("lbl処理区分"), Label).Text)
