@@ -67,9 +67,19 @@ Public Module modMain
     Public Sub Main()
         Application.EnableVisualStyles()
         subInit(Application.StartupPath)
-        Application.Run(New mFrmMT1218)
+        Application.Run(fncMainForm())
         gcnnMate.Close()
     End Sub
+
+    ''' <summary>
+    ''' The screen. Its designer's layout is for a 6x12 font: the scaling to this machine's default font is
+    ''' undone, so the positions that the screen definition sets match the rest of the screen.
+    ''' </summary>
+    Public Function fncMainForm() As mFrmMT1218
+        Dim frm As New mFrmMT1218
+        frm.Scale(New SizeF(6.0F / frm.CurrentAutoScaleDimensions.Width, 12.0F / frm.CurrentAutoScaleDimensions.Height))
+        Return frm
+    End Function
 
     ''' <summary>
     ''' Reads the settings, opens the database and creates the shared objects.

@@ -100,7 +100,7 @@ Public MustInherit Class TestBase
                If gcnnMate IsNot Nothing Then gcnnMate.Close()
                subInit(AppDomain.CurrentDomain.BaseDirectory)
                If setup IsNot Nothing Then setup()
-               Form = New mFrmMT1218
+               Form = fncMainForm()
                Form.Show()
                Pump()
            End Sub)
