@@ -92,9 +92,15 @@ Namespace cntFkeyPanel
                         mlblKey(intI).Text = mcntFPstrL_NAME(intKey)
                         mbtnKey(intI).Tag = intKey
                         mbtnKey(intI).Text = mcntFPstrB_NAME(intKey)
-                        mbtnKey(intI).BackColor = mcntFPcolBColor(intKey)
-                        mbtnKey(intI).ForeColor = mcntFPcolFColor(intKey)
                         mbtnKey(intI).Enabled = mcntFPintF_FUNC(intKey)
+                        ' A disabled key is shown plain grey, so it cannot be taken for one in use.
+                        If mcntFPintF_FUNC(intKey) Then
+                            mbtnKey(intI).BackColor = mcntFPcolBColor(intKey)
+                            mbtnKey(intI).ForeColor = mcntFPcolFColor(intKey)
+                        Else
+                            mbtnKey(intI).BackColor = SystemColors.Control
+                            mbtnKey(intI).ForeColor = SystemColors.ControlText
+                        End If
                     Next
                 Case 5
                     mlblMsg.Text = mcntFPstrMsg
