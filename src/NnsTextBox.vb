@@ -22,6 +22,11 @@ Namespace NnsTextBox
         ''' </summary>
         Public Shared NnsErrValueSh As Boolean
 
+        ''' <summary>
+        ''' The box whose refusal is being told, until it has the focus back.
+        ''' </summary>
+        Private Shared mtxtNnsErr As NnsTextBox
+
         Public Property NnsMode As USE_MODE
         Public Property NnsCharMode As CHAR_MODE
         Public Property NnsMinValue As Decimal
@@ -40,8 +45,10 @@ Namespace NnsTextBox
 
         Protected Overrides Sub OnLostFocus(ByVal e As EventArgs)
 
-            ' No check while the form closes: a message then would keep the program from ending.
-            If NnsExitCheck AndAlso Not Me.FindForm().Disposing Then
+            ' No check while the form closes (a message then would keep the program from ending),
+            ' nor while another box's value is being refused: its message and refocus take the
+            ' focus from this box.
+            If NnsExitCheck AndAlso Not Me.FindForm().Disposing AndAlso (mtxtNnsErr Is Nothing OrElse mtxtNnsErr.IsDisposed) Then
                 If fncNns_Check() Then
                     NnsErrValue = False
                     NnsErrValueSh = False
@@ -50,6 +57,7 @@ Namespace NnsTextBox
                     NnsErrValueSh = True
                     ' Told once the focus change has ended: a click finishes moving the focus
                     ' after this.
+                    mtxtNnsErr = Me
                     Me.BeginInvoke(New MethodInvoker(AddressOf subNns_Err))
                 End If
             End If
@@ -65,9 +73,7 @@ Namespace NnsTextBox
 
             MsgBox(NnsMsg)
             Me.Focus()
-            ' The message took the focus from the control entered, and that box's own check may
-            ' have cleared the shared flag.
-            NnsErrValueSh = True
+            mtxtNnsErr = Nothing
 
         End Sub
 
