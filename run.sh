@@ -26,7 +26,7 @@ psql_db() { psql -qtAX -h localhost -U mt1218 -d "$DB" -v ON_ERROR_STOP=1 "$@"; 
 psql_db -f src/DB/schema.sql
 [ "$(psql_db -c 'SELECT count(*) FROM m_tenpo')" != 0 ] || psql_db -f stubs/sample_data.sql
 
-export MONO_IOMAP=all
+export MONO_IOMAP=all FONTCONFIG_FILE=$PWD/src/fonts.conf
 xrun() { if [ -n "${DISPLAY:-}" ]; then "$@"; else xvfb-run -a -s "-screen 0 1280x1024x24" "$@"; fi; }
 case "${1:-}" in
     test)

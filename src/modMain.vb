@@ -78,6 +78,10 @@ Public Module modMain
     Public Function fncMainForm() As mFrmMT1218
         Dim frm As New mFrmMT1218
         frm.Scale(New SizeF(6.0F / frm.CurrentAutoScaleDimensions.Width, 12.0F / frm.CurrentAutoScaleDimensions.Height))
+        ' Mono draws a label's text only where a whole line fits, as the mode caption's does not.
+        For Each ctl As Control In frm.Controls
+            If TypeOf ctl Is Label AndAlso ctl.Height <= ctl.Font.Height Then ctl.Height = ctl.Font.Height + 1
+        Next
         Return frm
     End Function
 
