@@ -2695,6 +2695,7 @@ e_Ret:
             CntFP.cntsubFP_Disp(5)  'メッセージ表示
 
         Else
+            gtrnOracle.Rollback()
             MsgBox("ミックスマッチコード : " & mintCD & " の登録(削除)に失敗しました。")
         End If
 

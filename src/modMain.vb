@@ -51,7 +51,7 @@ Public Module modMain
     Public gintM_Max As Integer
 
     ''' <summary>The products of the mix that was read; empty for a new number.</summary>
-    Public gDBTable As New DataTable
+    Public gDBTable As DataTable
     Public gcnnMate As NpgsqlConnection
     Public gtrnOracle As NpgsqlTransaction
 
@@ -110,6 +110,7 @@ Public Module modMain
         gintSyohnTenpoLock = CInt(ini("商品店舗Lock"))
         gstrIniDB = ini("DB")
 
+        gDBTable = New DataTable
         gcnnMate = New NpgsqlConnection(gstrIniDB)
         gcnnMate.Open()
 

@@ -97,7 +97,6 @@ Public MustInherit Class TestBase
     Protected Sub StartForm(Optional ByVal setup As Action = Nothing)
         ResetDB()
         UI(Sub()
-               If gcnnMate IsNot Nothing Then gcnnMate.Close()
                subInit(AppDomain.CurrentDomain.BaseDirectory)
                If setup IsNot Nothing Then setup()
                Form = fncMainForm()
@@ -149,6 +148,7 @@ Public MustInherit Class TestBase
                    Form.Dispose()
                End If
                Pump()
+               gcnnMate.Close()
            End Sub)
         Answers.Clear()
         Messages.Clear()
