@@ -46,6 +46,21 @@ Public Class frmMs_Get
     End Sub
 
     ''' <summary>
+    ''' Opens the list. The screen's focused box takes the focus back first, as on Windows when the
+    ''' dialog before closed (Mono gives it back only later), so that it loses it to the list: the
+    ''' screen's LostFocus clears the cancel flag it set for the list (else the operator list reopened
+    ''' after a wrong password skips the check of the next pick).
+    ''' </summary>
+    Public Shadows Function ShowDialog() As DialogResult
+        For Each frm As Form In Application.OpenForms
+            If frm IsNot Me AndAlso frm.ActiveControl IsNot Nothing Then
+                frm.ActiveControl.Focus()
+            End If
+        Next
+        Return MyBase.ShowDialog()
+    End Function
+
+    ''' <summary>
     ''' Every opening lists master mintInMaster afresh and starts without a pick.
     ''' </summary>
     Protected Overrides Sub OnVisibleChanged(ByVal e As EventArgs)
