@@ -38,6 +38,12 @@ Namespace frmMIXMT_Out
         Private lvwMIX As New ListView
         Private btnOK As New Button
         Private mtblMIX As DataTable
+        ''' <summary>
+        ''' The caller's focused box. Windows gives it the focus back before ShowDialog returns, and
+        ''' the caller's SelectNextControl after a pick relies on it to run the box's checks; Mono with
+        ''' no window manager focuses nothing, so the list gives it back on closing.
+        ''' </summary>
+        Private mconCaller As Control
 
         Private Shared ReadOnly mstrHead() As String = {"", "", "店舗", "番号", "名称", "適用日", "適用時間", "適用戻日", "適用戻時間", "数量1", "金額1", "数量2", "金額2", "数量3", "金額3"}
         Private Shared ReadOnly mstrColumn() As String = {"", "", "tenpo", "cd", "nm", "strdate", "strtime", "enddate", "endtime", "kosu1", "kin1", "kosu2", "kin2", "kosu3", "kin3"}
@@ -51,7 +57,7 @@ Namespace frmMIXMT_Out
 
             Me.Text = "ミックスマッチ一覧"
             Me.ClientSize = New Size(900, 460)
-            Me.StartPosition = FormStartPosition.CenterParent
+            Me.StartPosition = FormStartPosition.CenterScreen
             Me.KeyPreview = True
 
             lbl.Text = "店舗"
@@ -87,6 +93,9 @@ Namespace frmMIXMT_Out
         Protected Overrides Sub OnLoad(ByVal e As EventArgs)
             MyBase.OnLoad(e)
 
+            For Each frm As Form In Application.OpenForms
+                If frm IsNot Me AndAlso frm.ContainsFocus Then mconCaller = frm.ActiveControl
+            Next
             mblnOutFlag = False
             If mlngInCond1_From = 0 And mlngInCond1_To = 0 Then
                 mlngInCond1_To = 99999
@@ -137,7 +146,7 @@ Namespace frmMIXMT_Out
             lvwMIX.Clear()
             For intI = 2 To mintMax_項目
                 If mblnIn有効(intI) Then
-                    lvwMIX.Columns.Add(mstrHead(intI), If(intI = 4, 140, If(intI = 5 Or intI = 7, 80, 60)))
+                    lvwMIX.Columns.Add(mstrHead(intI), If(intI = 4, 140, If(intI >= 5 And intI <= 8, 80, 60)))
                 End If
             Next
             For Each row As DataRow In mtblMIX.Rows
@@ -228,6 +237,11 @@ Namespace frmMIXMT_Out
 
             MsgBox(strFile & " に出力しました。")
             Me.Close()
+        End Sub
+
+        Protected Overrides Sub OnFormClosed(ByVal e As FormClosedEventArgs)
+            MyBase.OnFormClosed(e)
+            If mconCaller IsNot Nothing Then mconCaller.Focus()
         End Sub
 
         Private Sub subEnd(ByVal sender As Object, ByVal e As EventArgs)
