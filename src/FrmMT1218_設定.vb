@@ -3,7 +3,7 @@
 ''' field's line and on OK saves the file back as Shift_JIS. The screen reads it at its next start.
 ''' </summary>
 Public Class FrmMT1218_設定
-    Inherits Form
+    Inherits frmModal
 
     ''' <summary>
     ''' One field a row: the XmlData member and its line.
@@ -25,11 +25,6 @@ Public Class FrmMT1218_設定
     ''' VB copies a boxed structure held in an Object when passing it, and SetValue would set the copy.
     ''' </summary>
     Private mobjXml画面定義 As ValueType
-    ''' <summary>
-    ''' The caller's focused box, given the focus back on closing as Windows does; Mono with no
-    ''' window manager focuses nothing, and the screen's keys would not answer.
-    ''' </summary>
-    Private mconCaller As Control
 
     Public Sub New()
         Dim lbl As New Label
@@ -38,7 +33,6 @@ Public Class FrmMT1218_設定
 
         Me.Text = "画面定義の設定"
         Me.ClientSize = New Size(900, 480)
-        Me.StartPosition = FormStartPosition.CenterScreen
 
         lvw定義.SetBounds(10, 10, 880, 370)
         lvw定義.View = View.Details
@@ -71,9 +65,6 @@ Public Class FrmMT1218_設定
     Protected Overrides Sub OnLoad(ByVal e As EventArgs)
         MyBase.OnLoad(e)
 
-        For Each frm As Form In Application.OpenForms
-            If frm IsNot Me AndAlso frm.ContainsFocus Then mconCaller = frm.ActiveControl
-        Next
         Using r As New IO.StreamReader(mstrXml画面定義_File, Shift_JIS)
             mobjXml画面定義 = serializer.Deserialize(r)
         End Using
@@ -81,11 +72,6 @@ Public Class FrmMT1218_設定
             lvw定義.Items.Add(fld.Name).SubItems.Add(CStr(fld.GetValue(mobjXml画面定義)))
         Next
         lvw定義.Items(0).Selected = True
-    End Sub
-
-    Protected Overrides Sub OnFormClosed(ByVal e As FormClosedEventArgs)
-        MyBase.OnFormClosed(e)
-        If mconCaller IsNot Nothing Then mconCaller.Focus()
     End Sub
 
     Private Sub subRow_Select(ByVal sender As Object, ByVal e As EventArgs)

@@ -4,7 +4,7 @@ Namespace frmMIXMT_Out
     ''' masters of the store range with the fields that mblnIn有効 enables.
     ''' </summary>
     Public Class mFrmMIXMT_OUT
-        Inherits Form
+        Inherits frmModal
 
         ''' <summary>
         ''' 0 inquiry, 1 output.
@@ -38,12 +38,6 @@ Namespace frmMIXMT_Out
         Private lvwMIX As New ListView
         Private btnOK As New Button
         Private mtblMIX As DataTable
-        ''' <summary>
-        ''' The caller's focused box. Windows gives it the focus back before ShowDialog returns, and
-        ''' the caller's SelectNextControl after a pick relies on it to run the box's checks; Mono with
-        ''' no window manager focuses nothing, so the list gives it back on closing.
-        ''' </summary>
-        Private mconCaller As Control
 
         Private Shared ReadOnly mstrHead() As String = {"", "", "店舗", "番号", "名称", "適用日", "適用時間", "適用戻日", "適用戻時間", "数量1", "金額1", "数量2", "金額2", "数量3", "金額3"}
         Private Shared ReadOnly mstrColumn() As String = {"", "", "tenpo", "cd", "nm", "strdate", "strtime", "enddate", "endtime", "kosu1", "kin1", "kosu2", "kin2", "kosu3", "kin3"}
@@ -57,7 +51,6 @@ Namespace frmMIXMT_Out
 
             Me.Text = "ミックスマッチ一覧"
             Me.ClientSize = New Size(900, 460)
-            Me.StartPosition = FormStartPosition.CenterScreen
             Me.KeyPreview = True
 
             lbl.Text = "店舗"
@@ -93,9 +86,6 @@ Namespace frmMIXMT_Out
         Protected Overrides Sub OnLoad(ByVal e As EventArgs)
             MyBase.OnLoad(e)
 
-            For Each frm As Form In Application.OpenForms
-                If frm IsNot Me AndAlso frm.ContainsFocus Then mconCaller = frm.ActiveControl
-            Next
             mblnOutFlag = False
             If mlngInCond1_From = 0 And mlngInCond1_To = 0 Then
                 mlngInCond1_To = 99999
@@ -237,11 +227,6 @@ Namespace frmMIXMT_Out
 
             MsgBox(strFile & " に出力しました。")
             Me.Close()
-        End Sub
-
-        Protected Overrides Sub OnFormClosed(ByVal e As FormClosedEventArgs)
-            MyBase.OnFormClosed(e)
-            If mconCaller IsNot Nothing Then mconCaller.Focus()
         End Sub
 
         Private Sub subEnd(ByVal sender As Object, ByVal e As EventArgs)

@@ -2,7 +2,7 @@
 ''' The master list: code and name of master mintInMaster (3 stores, 10 products, 14 operators, 18 mixes).
 ''' </summary>
 Public Class frmMs_Get
-    Inherits Form
+    Inherits frmModal
 
     Public mintInMaster As Integer
     Public mintInKaisya As Integer
@@ -23,11 +23,6 @@ Public Class frmMs_Get
 
     Public Sub New()
         Font = New Font("ＭＳ ゴシック", 11.25!)
-        FormBorderStyle = FormBorderStyle.FixedDialog
-        StartPosition = FormStartPosition.CenterScreen
-        MaximizeBox = False
-        MinimizeBox = False
-        ShowInTaskbar = False
         ClientSize = New Size(460, 400)
 
         lstMS.View = View.Details
@@ -44,21 +39,6 @@ Public Class frmMs_Get
         Controls.AddRange(New Control() {lstMS, btnClose})
         CancelButton = btnClose
     End Sub
-
-    ''' <summary>
-    ''' Opens the list. The screen's focused box takes the focus back first, as on Windows when the
-    ''' dialog before closed (Mono gives it back only later), so that it loses it to the list: the
-    ''' screen's LostFocus clears the cancel flag it set for the list (else the operator list reopened
-    ''' after a wrong password skips the check of the next pick).
-    ''' </summary>
-    Public Shadows Function ShowDialog() As DialogResult
-        For Each frm As Form In Application.OpenForms
-            If frm IsNot Me AndAlso frm.ActiveControl IsNot Nothing Then
-                frm.ActiveControl.Focus()
-            End If
-        Next
-        Return MyBase.ShowDialog()
-    End Function
 
     ''' <summary>
     ''' Every opening lists master mintInMaster afresh and starts without a pick.

@@ -2,7 +2,7 @@
 ''' Asks for the operator's numeric password.
 ''' </summary>
 Public Class frmPassWord
-    Inherits Form
+    Inherits frmModal
 
     ''' <summary>What was typed; 0 when cancelled.</summary>
     Public mintPassWord As Integer
@@ -16,11 +16,6 @@ Public Class frmPassWord
 
         Text = "パスワード入力"
         Font = New Font("ＭＳ ゴシック", 11.25!)
-        FormBorderStyle = FormBorderStyle.FixedDialog
-        StartPosition = FormStartPosition.CenterScreen
-        MaximizeBox = False
-        MinimizeBox = False
-        ShowInTaskbar = False
         ClientSize = New Size(300, 110)
 
         lbl.Text = "パスワード"

@@ -2,7 +2,7 @@
 ''' Product selection: the products of a store with a tick column.
 ''' </summary>
 Public Class frmSyohn_Select_Dsp
-    Inherits Form
+    Inherits frmModal
 
     Public Structure Syohn_Data
         Dim lngCD As Long
@@ -29,11 +29,6 @@ Public Class frmSyohn_Select_Dsp
 
         Text = "商品選択"
         Font = New Font("ＭＳ ゴシック", 11.25!)
-        FormBorderStyle = FormBorderStyle.FixedDialog
-        StartPosition = FormStartPosition.CenterScreen
-        MaximizeBox = False
-        MinimizeBox = False
-        ShowInTaskbar = False
         ClientSize = New Size(640, 460)
 
         lbl.Text = "店舗"
