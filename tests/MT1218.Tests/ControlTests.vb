@@ -75,12 +75,7 @@ Public Class ControlTests
 
     <Fact>
     Public Sub KeysTheLoadedMixTurnsOffShowDisabledAndDoNothing()
-        StartForm()
-        UI(Sub()
-               Key(Keys.F7)
-               Type("txtTENPO", "1")
-               Type("txtCD", "1")
-           End Sub)
+        OpenMix1()
         WatchDialogs()
         UI(Sub()
                Assert.False(KeyButton("終了").Enabled)

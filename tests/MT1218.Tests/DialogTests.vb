@@ -1,7 +1,5 @@
 Imports System.Linq
 Imports System.Reflection
-Imports GrapeCity.Win.ElTabelle
-
 ''' <summary>
 ''' The dialogs as the screen opens them: the master list (Home, Shift+F1), the operator's password and
 ''' the product selection (F10), each answered as a user does.
@@ -40,19 +38,6 @@ Public Class DialogTests
                    CType(dlg.AcceptButton, Button).PerformClick()
                End Sub
     End Function
-
-    Private Function Grid() As MultiRowSheet
-        Return CType(Ctl("mrsSYOHN"), MultiRowSheet)
-    End Function
-
-    Private Sub OpenMix1()
-        StartForm()
-        UI(Sub()
-               Key(Keys.F7)
-               Type("txtTENPO", "1")
-               Type("txtCD", "1")
-           End Sub)
-    End Sub
 
     <Fact>
     Public Sub HomeInTheStoreBoxFillsTheStorePickedFromItsList()

@@ -1,24 +1,9 @@
-Imports GrapeCity.Win.ElTabelle
-
 ''' <summary>
 ''' Product entry in the grid of mix (store 1, number 1) opened in 変更: rows 0 and 1 hold its two products,
 ''' row 2 is the blank new row.
 ''' </summary>
 Public Class GridTests
     Inherits TestBase
-
-    Private Function Grid() As MultiRowSheet
-        Return CType(Ctl("mrsSYOHN"), MultiRowSheet)
-    End Function
-
-    Private Sub OpenMix1()
-        StartForm()
-        UI(Sub()
-               Key(Keys.F7)
-               Type("txtTENPO", "1")
-               Type("txtCD", "1")
-           End Sub)
-    End Sub
 
     ''' <summary>Types a code into the JAN cell of a row and ends it with a key, through the edit box as the keyboard does.</summary>
     Private Sub TypeJAN(ByVal intRow As Integer, ByVal strCode As String, ByVal keyData As Keys)

@@ -1,14 +1,8 @@
-Imports GrapeCity.Win.ElTabelle
-
 ''' <summary>
 ''' The store and number checks, and the saves of 新規, 変更 and 削除 through F12, read back from the database.
 ''' </summary>
 Public Class SaveTests
     Inherits TestBase
-
-    Private Function Grid() As MultiRowSheet
-        Return CType(Ctl("mrsSYOHN"), MultiRowSheet)
-    End Function
 
     Private Function Message() As String
         Return CType(Ctl("CntFP"), cntFkeyPanel.cntFkeyPanel).mcntFPstrMsg

@@ -105,6 +105,20 @@ Public MustInherit Class TestBase
            End Sub)
     End Sub
 
+    ''' <summary>The sample mix (store 1, number 1) opened in 変更: its two products in rows 0 and 1, row 2 blank.</summary>
+    Protected Sub OpenMix1()
+        StartForm()
+        UI(Sub()
+               Key(Keys.F7)
+               Type("txtTENPO", "1")
+               Type("txtCD", "1")
+           End Sub)
+    End Sub
+
+    Protected Function Grid() As MultiRowSheet
+        Return CType(Ctl("mrsSYOHN"), MultiRowSheet)
+    End Function
+
     ''' <summary>A private control or field of the screen.</summary>
     Protected Function Ctl(ByVal strName As String) As Object
         Dim prop As PropertyInfo = GetType(mFrmMT1218).GetProperty(strName, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance)
