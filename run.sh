@@ -31,7 +31,8 @@ xrun() { if [ -n "${DISPLAY:-}" ]; then "$@"; else xvfb-run -a -s "-screen 0 128
 case "${1:-}" in
     test)
         dotnet build MT1218.slnx -nologo -v q
-        xrun dotnet test MT1218.slnx --no-build -nologo ;;
+        xrun dotnet test MT1218.slnx --no-build -nologo | tee /tmp/mt1218-test.log
+        sed -nE 's/.*Failed: +([0-9]+), Passed: +([0-9]+).*/tests: \2 passed, \1 failed/p' /tmp/mt1218-test.log ;;
     start)
         dotnet build src/MT1218.vbproj -nologo -v q
         xrun mono src/bin/Debug/net48/MT1218.exe ;;
