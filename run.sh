@@ -27,6 +27,8 @@ psql_db -f src/DB/schema.sql
 [ "$(psql_db -c 'SELECT count(*) FROM m_tenpo')" != 0 ] || psql_db -f stubs/sample_data.sql
 
 export MONO_IOMAP=all FONTCONFIG_FILE=$PWD/src/fonts.conf
+# Mono's X11 keyboard needs a UTF-8 locale for keys that type non-ASCII text.
+export LANG=${LANG:-C.UTF-8}
 xrun() { if [ -n "${DISPLAY:-}" ]; then "$@"; else xvfb-run -a -s "-screen 0 1280x1024x24" "$@"; fi; }
 case "${1:-}" in
     test)
