@@ -48,7 +48,8 @@ Namespace GrapeCity.Win.ElTabelle
         ''' </summary>
         Private mblnNoLeave As Boolean
         ''' <summary>
-        ''' Counts the moves asked by KeyAction, so a key whose KeyDown handler moved is not acted on again.
+        ''' Counts the moves to a cell, so a key whose KeyDown handler moved (or was refused by LeaveCell) is
+        ''' not acted on again; a move with no cell to go to is none.
         ''' </summary>
         Private mintMoves As Integer
         Private mblnKeyDown As Boolean
@@ -192,10 +193,8 @@ Namespace GrapeCity.Win.ElTabelle
                 Case MKeyAction.CurrentCellSave
                     subSave()
                 Case MKeyAction.NextColumn
-                    mintMoves += 1
                     subMoveTo(fncNextCell(CurrentCellAddress.Y, CurrentCellAddress.X + 1))
                 Case MKeyAction.NextMRow
-                    mintMoves += 1
                     subMoveTo(fncNextCell(CurrentCellAddress.Y + 1, 0))
                 Case Else
                     Throw New NotImplementedException()
@@ -254,6 +253,7 @@ Namespace GrapeCity.Win.ElTabelle
 
         Private Sub subMoveTo(ByVal pt As Point)
             If pt.X >= 0 AndAlso CurrentCellAddress.X >= 0 Then
+                mintMoves += 1
                 CurrentCell = Rows(pt.Y).Cells(pt.X)
             End If
         End Sub
@@ -309,6 +309,17 @@ Namespace GrapeCity.Win.ElTabelle
             If mblnKeyDown Then Return False
             Return MyBase.ProcessDataGridViewKey(e)
         End Function
+
+        ''' <summary>
+        ''' A tick of the current check box, by a click or the Space key, goes into the cell at once: the
+        ''' form reads the cell with no other step.
+        ''' </summary>
+        Protected Overrides Sub OnCellContentClick(ByVal e As DataGridViewCellEventArgs)
+            MyBase.OnCellContentClick(e)
+            If CurrentCellAddress = New Point(e.ColumnIndex, e.RowIndex) AndAlso TypeOf CurrentCell Is DataGridViewCheckBoxCell Then
+                CommitEdit(DataGridViewDataErrorContexts.Commit)
+            End If
+        End Sub
 
         ''' <summary>
         ''' A value put in the blank new row makes it a row, and a new blank row follows.

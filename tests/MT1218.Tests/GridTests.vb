@@ -56,6 +56,14 @@ Public Class GridTests
                Assert.False(g.AllowUserToAddMRows)
                Assert.Equal(3, g.MaxMRows)
            End Sub)
+        ' A good code in the same cell, now the last row, is looked up on Enter and a new row follows.
+        TypeJAN(2, "4901234567832", Keys.Enter)
+        UI(Sub()
+               Dim g As MultiRowSheet = Grid()
+               Assert.Equal({"チョコレート", "20", "80", "128"}, {g(2, "SYOHNNM").Text, g(2, "BUMON").Text, g(2, "DKINS").Text, g(2, "UKINS").Text})
+               Assert.Equal(4, g.MaxMRows)
+           End Sub)
+        Assert.Single(Messages)
     End Sub
 
     <Fact>

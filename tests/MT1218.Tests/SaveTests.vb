@@ -72,7 +72,14 @@ Public Class SaveTests
                ' A hidden field keeps its stored value.
                Form.mbln有効(8) = False
                Type("txt適用戻時間", "2200")
-               Grid()(0, "DELCHK").Text = "Checked"
+               ' The first product's box ticked with Space, as the keyboard gives it to the sheet; F12 follows at once.
+               Dim g As MultiRowSheet = Grid()
+               g.Focus()
+               g.CurrentCell = g.Rows(0).Cells("DELCHK")
+               For Each intMsg As Integer In {&H100, &H101}
+                   Dim msg As Windows.Forms.Message = Windows.Forms.Message.Create(g.Handle, intMsg, New IntPtr(CInt(Keys.Space)), IntPtr.Zero)
+                   GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {msg})
+               Next
                Key(Keys.F12)
                Assert.Equal("ミックスマッチコード : 1 を変更登録しました。", Message())
            End Sub)
