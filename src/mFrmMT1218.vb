@@ -1603,11 +1603,11 @@ e_Ret:
         Dim intStart_Date As Integer
         Dim intEnd_Date As Integer
 
-        intStart_Date = CInt(Replace(txt適用日付.Text, "/", ""))
-        intEnd_Date = CInt(Replace(txt適用戻日.Text, "/", ""))
+        intStart_Date = Val(Replace(txt適用日付.Text, "/", ""))
+        intEnd_Date = Val(Replace(txt適用戻日.Text, "/", ""))
 
-        intStart_Time = CInt(Replace(txt適用時間.Text, ":", "")) * 100
-        intEnd_Time = CInt(Replace(txt適用戻時間.Text, ":", "")) * 100 + 59
+        intStart_Time = Val(Replace(txt適用時間.Text, ":", "")) * 100
+        intEnd_Time = Val(Replace(txt適用戻時間.Text, ":", "")) * 100 + 59
 
     End Sub
 #End Region
@@ -2269,7 +2269,7 @@ e_Ret:
                 Call mrsSYOHN.KeyAction(MKeyAction.CurrentCellSave)
                 If mrsSYOHN.ActiveCellKey = "JAN" Then
                     If mrsSYOHN(intReset, "JAN").Text <> Nothing Then 商品検索 = Mid((mrsSYOHN(intReset, "JAN").Text), 1, F担当)
-                    If fnc商品検索(商品検索, sender) Then
+                    If mrsSYOHN(intReset, "JAN").Text <> Nothing AndAlso fnc商品検索(商品検索, sender) Then
                         'Added 2014-09-23 機種変更に伴うGRID変更対応 identify by 20140923
                         mrsSYOHN.AllowUserToAddMRows = True
                     End If
@@ -2566,110 +2566,115 @@ e_Ret:
         'TRAN開始
         gtrnOracle = gcnnMate.BeginTransaction()
 
-        ' Both data objects share the transaction, so the header and the product links commit
-        ' together.
-        gobjSyohn.mtrnOracle = gtrnOracle
-        gobjMixmt.mtrnOracle = gtrnOracle
+        ' A step that raises fails the save like one that returns False, so it is rolled back below.
+        Try
+            ' Both data objects share the transaction, so the header and the product links commit
+            ' together.
+            gobjSyohn.mtrnOracle = gtrnOracle
+            gobjMixmt.mtrnOracle = gtrnOracle
 
-        Select Case mint処理区分
+            Select Case mint処理区分
 
-            Case 新規
+                Case 新規
 
-                ' Another terminal created this number after it was checked here.
-                If blnBitO = True Then
-                    MsgBox("すでに登録されています。" & vbNewLine & vbNewLine & "メンテナンス中に他で登録されたと思われます。", MsgBoxStyle.OkOnly, "警告")
-                    blnRet = False
-                Else
-
-                    CntFP.mcntFPstrMsg = "ミックスマッチ登録中です。"
-                    CntFP.cntsubFP_Disp(5)  'メッセージ表示
-
-                    '格納配列にコピー
-                    Call SubSyohn_Data_Get()
-
-                    With gobjMixmt
-                        .mintKAISYA = gintIni会社        '会社
-                        .mintTENPO = gintM_Tenpo              '店舗コード
-                        .mintCD = gintM_Cd                    'ミックスマッチ番号
-                        If FncMIX_新規処理() Then
-                            blnRet = .Fnc送信ミックス処理(1) '登録
-                        Else
-                            blnRet = False
-                        End If
-                    End With
-
-                    '商品にMix登録する
-                    If Fnc商品_Mix_削除() Then
-                        ' Links are cleared first and then rebuilt from the grid. Rows removed or
-                        ' marked for deletion lose the link, and kept rows are linked again.
-                        blnRet = Fnc商品_Mix_登録()
-
+                    ' Another terminal created this number after it was checked here.
+                    If blnBitO = True Then
+                        MsgBox("すでに登録されています。" & vbNewLine & vbNewLine & "メンテナンス中に他で登録されたと思われます。", MsgBoxStyle.OkOnly, "警告")
+                        blnRet = False
                     Else
-                        blnRet = False
-                    End If
 
-                End If
+                        CntFP.mcntFPstrMsg = "ミックスマッチ登録中です。"
+                        CntFP.cntsubFP_Disp(5)  'メッセージ表示
 
-            Case 変更
-                If Not blnBitO Then
-                    MsgBox("まだ登録されていません。" & vbNewLine & vbNewLine & "メンテナンス中に他で削除されたと思われます。", MsgBoxStyle.OkOnly, "警告")
-                    blnRet = False
-                Else
+                        '格納配列にコピー
+                        Call SubSyohn_Data_Get()
 
-                    CntFP.mcntFPstrMsg = "ミックスマッチ変更中です。"
-                    CntFP.cntsubFP_Disp(5)  'メッセージ表示
+                        With gobjMixmt
+                            .mintKAISYA = gintIni会社        '会社
+                            .mintTENPO = gintM_Tenpo              '店舗コード
+                            .mintCD = gintM_Cd                    'ミックスマッチ番号
+                            If FncMIX_新規処理() Then
+                                blnRet = .Fnc送信ミックス処理(1) '登録
+                            Else
+                                blnRet = False
+                            End If
+                        End With
 
-                    '格納配列にコピー
-                    Call SubSyohn_Data_Get()
+                        '商品にMix登録する
+                        If blnRet AndAlso Fnc商品_Mix_削除() Then
+                            ' Links are cleared first and then rebuilt from the grid. Rows removed or
+                            ' marked for deletion lose the link, and kept rows are linked again.
+                            blnRet = Fnc商品_Mix_登録()
 
-                    With gobjMixmt
-                        .mintKAISYA = gintIni会社        '会社
-                        .mintTENPO = gintM_Tenpo              '店舗コード
-                        .mintCD = gintM_Cd               'ミックスマッチ番号
-                        If FncMIX_変更処理() Then
-                            blnRet = .Fnc送信ミックス処理(1) '登録
                         Else
                             blnRet = False
                         End If
-                    End With
 
-                    '商品にMix登録する
-                    If Fnc商品_Mix_削除() Then
-                        blnRet = Fnc商品_Mix_登録()
+                    End If
 
+                Case 変更
+                    If Not blnBitO Then
+                        MsgBox("まだ登録されていません。" & vbNewLine & vbNewLine & "メンテナンス中に他で削除されたと思われます。", MsgBoxStyle.OkOnly, "警告")
+                        blnRet = False
                     Else
-                        blnRet = False
-                    End If
 
-                End If
+                        CntFP.mcntFPstrMsg = "ミックスマッチ変更中です。"
+                        CntFP.cntsubFP_Disp(5)  'メッセージ表示
 
-            Case 削除
-                If Not blnBitO Then
-                    MsgBox("まだ登録されていません。" & vbNewLine & vbNewLine & "メンテナンス中に他で削除されたと思われます。", MsgBoxStyle.OkOnly, "警告")
-                    blnRet = False
-                Else
-                    CntFP.mcntFPstrMsg = "ミックスマッチ削除中です。"
-                    CntFP.cntsubFP_Disp(5)  'メッセージ表示
+                        '格納配列にコピー
+                        Call SubSyohn_Data_Get()
 
-                    With gobjMixmt
-                        .mintKAISYA = gintIni会社              '会社
-                        .mintTENPO = gintM_Tenpo               '店舗コード
-                        .mintCD = gintM_Cd                     'ミックスマッチ番号
-                        ' In delete mode the send (2) runs before the header delete SQL, and the
-                        ' links are cleared afterwards.
-                        If .Fnc送信ミックス処理(2) Then
-                            blnRet = FncMIX_削除処理()
+                        With gobjMixmt
+                            .mintKAISYA = gintIni会社        '会社
+                            .mintTENPO = gintM_Tenpo              '店舗コード
+                            .mintCD = gintM_Cd               'ミックスマッチ番号
+                            If FncMIX_変更処理() Then
+                                blnRet = .Fnc送信ミックス処理(1) '登録
+                            Else
+                                blnRet = False
+                            End If
+                        End With
+
+                        '商品にMix登録する
+                        If blnRet AndAlso Fnc商品_Mix_削除() Then
+                            blnRet = Fnc商品_Mix_登録()
+
                         Else
                             blnRet = False
                         End If
-                    End With
 
-                    '商品のMix登録を削除する
-                    If Not Fnc商品_Mix_削除() Then
-                        blnRet = False
                     End If
-                End If
-        End Select
+
+                Case 削除
+                    If Not blnBitO Then
+                        MsgBox("まだ登録されていません。" & vbNewLine & vbNewLine & "メンテナンス中に他で削除されたと思われます。", MsgBoxStyle.OkOnly, "警告")
+                        blnRet = False
+                    Else
+                        CntFP.mcntFPstrMsg = "ミックスマッチ削除中です。"
+                        CntFP.cntsubFP_Disp(5)  'メッセージ表示
+
+                        With gobjMixmt
+                            .mintKAISYA = gintIni会社              '会社
+                            .mintTENPO = gintM_Tenpo               '店舗コード
+                            .mintCD = gintM_Cd                     'ミックスマッチ番号
+                            ' In delete mode the send (2) runs before the header delete SQL, and the
+                            ' links are cleared afterwards.
+                            If .Fnc送信ミックス処理(2) Then
+                                blnRet = FncMIX_削除処理()
+                            Else
+                                blnRet = False
+                            End If
+                        End With
+
+                        '商品のMix登録を削除する
+                        If Not Fnc商品_Mix_削除() Then
+                            blnRet = False
+                        End If
+                    End If
+            End Select
+        Catch ex As Exception
+            blnRet = False
+        End Try
 
 
         '戻り値を判定してコミット

@@ -114,6 +114,8 @@ Public Class ControlTests
     <Theory>
     <InlineData("txt適用日付", "20261340", "入力は 日付 です。")>
     <InlineData("txt適用時間", "2460", "入力は 時分 です。")>
+    <InlineData("txt適用時間", "9:3a", "入力は 時分 です。")>
+    <InlineData("txt適用戻日", "2026-12-31", "入力は 日付 です。")>
     <InlineData("txt数量１", "1a", "入力は 0-999 です。")>
     <InlineData("txt数量１", "1000", "入力は 0-999 です。")>
     <InlineData("txt金額１", "-5", "入力は 0-9999999 です。")>

@@ -22,7 +22,8 @@ Public Class GridTests
     <Fact>
     Public Sub AFoundCodeFillsItsRowFromTheStoresProductsAndMovesOn()
         OpenMix1()
-        ' Row 0 is looked up on Enter by KeyDown itself, with the code typed.
+        ' Row 0 is looked up on Enter by KeyDown itself, with the code typed; a cleared code is not looked up.
+        TypeJAN(0, "", Keys.Enter)
         TypeJAN(0, "4901234567849", Keys.Enter)
         UI(Sub()
                Dim g As MultiRowSheet = Grid()

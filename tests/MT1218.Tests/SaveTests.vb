@@ -112,12 +112,17 @@ Public Class SaveTests
                ' Another terminal registers the same number meanwhile.
                clsCommDB.fncSQL_Exec("INSERT INTO m_mixmt (kaisya, tenpo, cd, nm) VALUES (1, 1, 5, '他端末')", Nothing)
                Key(Keys.F12)
+               ' A step that raises: an empty quantity.
+               TypeNew("7")
+               Type("txt数量１", "")
+               Key(Keys.F12)
                TypeNew("6")
                Key(Keys.F12)
                Assert.Equal("ミックスマッチコード : 6 を新規登録しました。", Message())
            End Sub)
         Assert.Equal("すでに登録されています。", Messages(1).Split(CChar(vbCr))(0))
-        Assert.Equal(0L, DBValue("SELECT count(*) FROM t_send WHERE cd = 5"))
+        Assert.Equal(0L, DBValue("SELECT count(*) FROM t_send WHERE cd IN (5, 7)"))
+        Assert.Equal("ミックスマッチコード : 7 の登録(削除)に失敗しました。", Messages(4))
     End Sub
 
     <Fact>
