@@ -235,54 +235,54 @@ Public Class mFrmMT1218
 
         ' ファンクションキー設定
         CntFP.mcntFPintF_FUNC(0) = True
-        CntFP.mcntFPintF_FUNC(1) = True  '終了
-        CntFP.mcntFPintF_FUNC(3) = False  '中止
-        CntFP.mcntFPintF_FUNC(5) = True  'フリー
-        CntFP.mcntFPintF_FUNC(6) = True  '新規
-        CntFP.mcntFPintF_FUNC(7) = True  '変更
-        CntFP.mcntFPintF_FUNC(8) = True  '削除
-        CntFP.mcntFPintF_FUNC(9) = True   '出力
-        CntFP.mcntFPintF_FUNC(10) = True  '商品選択
-        CntFP.mcntFPintF_FUNC(11) = False '検索
-        CntFP.mcntFPintF_FUNC(12) = False '実行
-        CntFP.mcntFPintF_FUNC(13) = True  '担当
-        CntFP.mcntFPintF_FUNC(17) = True  '設定
+        CntFP.mcntFPintF_FUNC(F終了) = True  '終了
+        CntFP.mcntFPintF_FUNC(F中止) = False  '中止
+        CntFP.mcntFPintF_FUNC(Fフリー) = True  'フリー
+        CntFP.mcntFPintF_FUNC(F新規) = True  '新規
+        CntFP.mcntFPintF_FUNC(F変更) = True  '変更
+        CntFP.mcntFPintF_FUNC(F削除) = True  '削除
+        CntFP.mcntFPintF_FUNC(F出力) = True   '出力
+        CntFP.mcntFPintF_FUNC(F商品選択) = True  '商品選択
+        CntFP.mcntFPintF_FUNC(F検索) = False '検索
+        CntFP.mcntFPintF_FUNC(F実行) = False '実行
+        CntFP.mcntFPintF_FUNC(F担当) = True  '担当
+        CntFP.mcntFPintF_FUNC(F設定) = True  '設定
 
         ' ファンクションキー名称
-        CntFP.mcntFPstrL_NAME(1) = "F1"
-        CntFP.mcntFPstrB_NAME(1) = "終了"
-        CntFP.mcntFPcolBColor(1) = Color.LightCoral
-        CntFP.mcntFPcolFColor(1) = Color.Black
+        CntFP.mcntFPstrL_NAME(F終了) = "F1"
+        CntFP.mcntFPstrB_NAME(F終了) = "終了"
+        CntFP.mcntFPcolBColor(F終了) = Color.LightCoral
+        CntFP.mcntFPcolFColor(F終了) = Color.Black
 
-        CntFP.mcntFPstrL_NAME(3) = "F3"
-        CntFP.mcntFPstrB_NAME(3) = "中止"
-        CntFP.mcntFPcolBColor(3) = Color.LightPink
-        CntFP.mcntFPcolFColor(3) = Color.Red
+        CntFP.mcntFPstrL_NAME(F中止) = "F3"
+        CntFP.mcntFPstrB_NAME(F中止) = "中止"
+        CntFP.mcntFPcolBColor(F中止) = Color.LightPink
+        CntFP.mcntFPcolFColor(F中止) = Color.Red
 
-        CntFP.mcntFPstrL_NAME(5) = "F5"
-        CntFP.mcntFPstrB_NAME(5) = "フリー"
-        CntFP.mcntFPcolBColor(5) = gcolBフリー
-        CntFP.mcntFPcolFColor(5) = gcolFフリー
+        CntFP.mcntFPstrL_NAME(Fフリー) = "F5"
+        CntFP.mcntFPstrB_NAME(Fフリー) = "フリー"
+        CntFP.mcntFPcolBColor(Fフリー) = gcolBフリー
+        CntFP.mcntFPcolFColor(Fフリー) = gcolFフリー
 
-        CntFP.mcntFPstrL_NAME(6) = "F6"
-        CntFP.mcntFPstrB_NAME(6) = "新規"
-        CntFP.mcntFPcolBColor(6) = gcolB新規
-        CntFP.mcntFPcolFColor(6) = gcolF新規
+        CntFP.mcntFPstrL_NAME(F新規) = "F6"
+        CntFP.mcntFPstrB_NAME(F新規) = "新規"
+        CntFP.mcntFPcolBColor(F新規) = gcolB新規
+        CntFP.mcntFPcolFColor(F新規) = gcolF新規
 
-        CntFP.mcntFPstrL_NAME(7) = "F7"
-        CntFP.mcntFPstrB_NAME(7) = "変更"
-        CntFP.mcntFPcolBColor(7) = gcolB変更
-        CntFP.mcntFPcolFColor(7) = gcolF変更
+        CntFP.mcntFPstrL_NAME(F変更) = "F7"
+        CntFP.mcntFPstrB_NAME(F変更) = "変更"
+        CntFP.mcntFPcolBColor(F変更) = gcolB変更
+        CntFP.mcntFPcolFColor(F変更) = gcolF変更
 
-        CntFP.mcntFPstrL_NAME(8) = "F8"
-        CntFP.mcntFPstrB_NAME(8) = "削除"
-        CntFP.mcntFPcolBColor(8) = gcolB削除
-        CntFP.mcntFPcolFColor(8) = gcolF削除
+        CntFP.mcntFPstrL_NAME(F削除) = "F8"
+        CntFP.mcntFPstrB_NAME(F削除) = "削除"
+        CntFP.mcntFPcolBColor(F削除) = gcolB削除
+        CntFP.mcntFPcolFColor(F削除) = gcolF削除
 
-        CntFP.mcntFPstrL_NAME(9) = "F9"
-        CntFP.mcntFPstrB_NAME(9) = "出力"
-        CntFP.mcntFPcolBColor(9) = gcolB印字
-        CntFP.mcntFPcolFColor(9) = gcolF印字
+        CntFP.mcntFPstrL_NAME(F出力) = "F9"
+        CntFP.mcntFPstrB_NAME(F出力) = "出力"
+        CntFP.mcntFPcolBColor(F出力) = gcolB印字
+        CntFP.mcntFPcolFColor(F出力) = gcolF印字
 
         CntFP.mcntFPstrL_NAME(F商品選択) = "F10"
         CntFP.mcntFPstrB_NAME(F商品選択) = "商品選択"
@@ -1072,7 +1072,7 @@ Public Class mFrmMT1218
 
         If e = True Then    'マウスオンのとき
 
-            If 1 = intI Or 3 = intI Or F担当 = intI Then
+            If F終了 = intI Or F中止 = intI Or F担当 = intI Then
                 '終了、中止、担当のイベントが発生した場合
                 Select Case CInt(Me.ActiveControl.Tag)
                     ' The cases follow the Tag numbers. A new input box needs an entry here and in
