@@ -165,21 +165,9 @@ Public Class mFrmMT1218
     Private Const F変更 As Integer = 7
     Private Const F削除 As Integer = 8
     Private Const F出力 As Integer = 9
-    ''' <summary>
-    ''' The value 10 is also the master number given to gFrmMs_Get for the product list and matched
-    ''' in its Select Case. Renumbering this key changes which list opens.
-    ''' </summary>
     Private Const F商品選択 As Integer = 10
-    ''' <summary>
-    ''' The value 11 is also passed to mrsSYOHN.KeyAction as a key action in the grid handlers.
-    ''' Renumbering this key changes which grid action runs.
-    ''' </summary>
     Private Const F検索 As Integer = 11
     Private Const F実行 As Integer = 12
-    ''' <summary>
-    ''' The value 13 is also used as the length passed to Mid when cutting JAN text, matching the
-    ''' 13-digit "0000000000000" format. Renumbering this key would change that cut as well.
-    ''' </summary>
     Private Const F担当 As Integer = 13
     Private Const F設定 As Integer = 17
 
@@ -1854,7 +1842,7 @@ e_Ret:
             .mlngInCond2_From = 0
             .mlngInCond2_To = 0
 
-            .mintInMaster = F商品選択
+            .mintInMaster = 10
             .mintInKaisya = gintIni会社
 
             mblnChk_Cancel = True
@@ -1896,10 +1884,10 @@ e_Ret:
 
                 Select Case .mintInMaster
 
-                    Case F商品選択     '商品コード'
+                    Case 10     '商品コード'
                         mrsSYOHN(intSet_Row, "JAN").Text = CStr(Format(.mlngOutCD, "0000000000000"))
                         ' The first 13 characters of the 13-digit text are the code.
-                        lngJan = Mid(mrsSYOHN(intSet_Row, "JAN").Text, 1, F担当)
+                        lngJan = Mid(mrsSYOHN(intSet_Row, "JAN").Text, 1, 13)
 
                         With gobjSyohn
                             ReDim .mudtSYOHN(0)
@@ -1918,8 +1906,7 @@ e_Ret:
                             mrsSYOHN(intSet_Row, "DKINS").Value = gobjSyohn.mudtSYOHN(0).mdecDKINS
                             mrsSYOHN(intSet_Row, "UKINS").Value = gobjSyohn.mudtSYOHN(0).mdecUKINS
 
-                            ' Passes key action 11 (F検索) after filling the row.
-                            Call mrsSYOHN.KeyAction(F検索)
+                            Call mrsSYOHN.KeyAction(MKeyAction.NextMRow)
                         End If
 
                 End Select
@@ -2264,11 +2251,11 @@ e_Ret:
         If e.KeyCode = Keys.Enter Then
             If intReset > 0 Then
                 Call mrsSYOHN.KeyAction(MKeyAction.CurrentCellSave)
-                Call mrsSYOHN.KeyAction(F検索)
+                Call mrsSYOHN.KeyAction(MKeyAction.NextMRow)
             Else
                 Call mrsSYOHN.KeyAction(MKeyAction.CurrentCellSave)
                 If mrsSYOHN.ActiveCellKey = "JAN" Then
-                    If mrsSYOHN(intReset, "JAN").Text <> Nothing Then 商品検索 = Mid((mrsSYOHN(intReset, "JAN").Text), 1, F担当)
+                    If mrsSYOHN(intReset, "JAN").Text <> Nothing Then 商品検索 = Mid(mrsSYOHN(intReset, "JAN").Text, 1, 13)
                     If mrsSYOHN(intReset, "JAN").Text <> Nothing AndAlso fnc商品検索(商品検索, sender) Then
                         'Added 2014-09-23 機種変更に伴うGRID変更対応 identify by 20140923
                         mrsSYOHN.AllowUserToAddMRows = True
@@ -2296,9 +2283,8 @@ e_Ret:
                     Exit Sub
                 End If
 
-                商品検索 = Mid((mrsSYOHN(intReset, "JAN").Text), 1, F担当)
+                商品検索 = Mid(mrsSYOHN(intReset, "JAN").Text, 1, 13)
 
-                ' Cutting to the first 13 characters uses F担当 as the length.
                 If fnc商品検索(商品検索, sender) Then
 
                     Dim lngJAN As Long = 0

@@ -2,7 +2,7 @@
 Namespace GrapeCity.Win.ElTabelle
 
     ''' <summary>
-    ''' What KeyAction and Shortcuts do. The form passes 11 (its F検索 key) after filling a row.
+    ''' What KeyAction and Shortcuts do.
     ''' </summary>
     Public Enum MKeyAction
         NextColumn = 1
