@@ -89,7 +89,7 @@ Public Class mFrmMT1218
     ''' <summary>
     ''' Indexed by the F-key constants below, from 1 to 24.
     ''' </summary>
-    Dim Fkey((24)) As Boolean 'ファンクション有効／無効
+    Dim Fkey(24) As Boolean 'ファンクション有効／無効
     ''' <summary>
     ''' When True, the LostFocus checks skip validation. Each check clears it on exit.
     ''' </summary>
@@ -409,13 +409,9 @@ Public Class mFrmMT1218
     Private Sub subXml_画面定義_Read()
         Dim r As System.IO.StreamReader
         Dim ex As Exception
-        Dim FpathName As String
         Dim objData As Object
-        Dim objNothing As XmlData
 
-        FpathName = ""
         objData = Nothing
-        objNothing = Nothing
 
         mstrXml画面定義_File = gstrAPL_PATH & mstr画面定義_File
         r = New System.IO.StreamReader(mstrXml画面定義_File, Shift_JIS)
@@ -426,10 +422,9 @@ Public Class mFrmMT1218
             ' An empty result leaves every field string Nothing. Split then yields a single
             ' element, and the mapping raises on part 1.
             If objData Is Nothing Then
-                mXml画面定義 = objNothing
+                mXml画面定義 = Nothing
             Else
-                mXml画面定義 = CType(objData _
-                    , XmlData)
+                mXml画面定義 = CType(objData, XmlData)
             End If
 
             r.Close()
@@ -1196,7 +1191,6 @@ Public Class mFrmMT1218
 
         End If
 
-        e = 0
     End Sub
 #End Region
 
@@ -1384,7 +1378,7 @@ Public Class mFrmMT1218
         If fnc商品表CHK() = False Then
 
             ' Home value 18 with gintIni検索 = 1 opens the mix list, not the general master list.
-            If ((intHome = 18) And (gintIni検索 = 1)) Then
+            If intHome = 18 And gintIni検索 = 1 Then
 
                 'フォームのインスタンスを作成
                 Dim objFrmMIX As New frmMIXMT_Out.mFrmMIXMT_OUT
@@ -1484,7 +1478,7 @@ Public Class mFrmMT1218
 
                             Case 10
                                 ' Master 10 writes the chosen product into the active grid row.
-                                mrsSYOHN(mrsSYOHN.ActiveMRowIndex, "JAN").Text = CStr(Format(.mlngOutCD, "0000000000000"))
+                                mrsSYOHN(mrsSYOHN.ActiveMRowIndex, "JAN").Text = Format(.mlngOutCD, "0000000000000")
                                 mrsSYOHN(mrsSYOHN.ActiveMRowIndex, "SYOHNNM").Text = gFrmMs_Get.mstrOutNM
 
                             Case 14     '担当'
@@ -1885,7 +1879,7 @@ e_Ret:
                 Select Case .mintInMaster
 
                     Case 10     '商品コード'
-                        mrsSYOHN(intSet_Row, "JAN").Text = CStr(Format(.mlngOutCD, "0000000000000"))
+                        mrsSYOHN(intSet_Row, "JAN").Text = Format(.mlngOutCD, "0000000000000")
                         ' The first 13 characters of the 13-digit text are the code.
                         lngJan = Mid(mrsSYOHN(intSet_Row, "JAN").Text, 1, 13)
 
@@ -1952,9 +1946,6 @@ e_Ret:
 
         Dim str検索SQL As String = Nothing
         Dim blnRet As Boolean
-        Dim intMixMT_Cd As Integer
-
-        intMixMT_Cd = 0
 
         With gobjSyohn
             .mintKaisya = gintIni会社
@@ -2000,9 +1991,7 @@ e_Ret:
 
         Dim row As DataRow
         Dim cnt As Integer = 0
-        Dim ColCnt As Integer
 
-        ColCnt = gDBTable.Columns.Count
         mrsSYOHN.AllowUserToAddMRows = True
 
         ' The grid is hidden while it is filled row by row and shown again afterwards.
@@ -2108,7 +2097,6 @@ e_Ret:
         Dim intSet_Row As Integer
         Dim lngからJAN As Long
 
-        intSet_Row = 0
         ' The number of grid rows before the merge. The merge buffer is sized from it plus the
         ' picks.
         intSet_Row = mrsSYOHN.MaxMRows
@@ -2151,16 +2139,15 @@ e_Ret:
                     ' at slot 0.
                     For intI = 0 To intSet_Row - 2
 
-                        Dim int格納No As Integer = intI
                         lngからJAN = CLng(mrsSYOHN(intI, "JAN").Value)
 
                         If lngからJAN <> 0 Then
 
-                            Me.mudtSYOHN_SET(int格納No).lngCD = mrsSYOHN(intI, "JAN").Value
-                            Me.mudtSYOHN_SET(int格納No).strSYOHNNM = mrsSYOHN(intI, "SYOHNNM").Value
-                            Me.mudtSYOHN_SET(int格納No).intBUMON = mrsSYOHN(intI, "BUMON").Value
-                            Me.mudtSYOHN_SET(int格納No).decDKIN = mrsSYOHN(intI, "DKINS").Value
-                            Me.mudtSYOHN_SET(int格納No).decUKIN = mrsSYOHN(intI, "UKINS").Value
+                            Me.mudtSYOHN_SET(intI).lngCD = mrsSYOHN(intI, "JAN").Value
+                            Me.mudtSYOHN_SET(intI).strSYOHNNM = mrsSYOHN(intI, "SYOHNNM").Value
+                            Me.mudtSYOHN_SET(intI).intBUMON = mrsSYOHN(intI, "BUMON").Value
+                            Me.mudtSYOHN_SET(intI).decDKIN = mrsSYOHN(intI, "DKINS").Value
+                            Me.mudtSYOHN_SET(intI).decUKIN = mrsSYOHN(intI, "UKINS").Value
 
                         End If
 
@@ -2194,17 +2181,16 @@ e_Ret:
 
                     For intI = 0 To UBound(Me.mudtSYOHN_SET)
 
-                        Dim int格納No3 As Integer = intI
-                        lngからJAN = mudtSYOHN_SET(int格納No3).lngCD
+                        lngからJAN = mudtSYOHN_SET(intI).lngCD
 
                         If lngからJAN <> 0 Then
 
                             mrsSYOHN.AllowUserToAddMRows = True
-                            mrsSYOHN(intI, "JAN").Value = Me.mudtSYOHN_SET(int格納No3).lngCD
-                            mrsSYOHN(intI, "SYOHNNM").Value = Me.mudtSYOHN_SET(int格納No3).strSYOHNNM
-                            mrsSYOHN(intI, "BUMON").Value = Me.mudtSYOHN_SET(int格納No3).intBUMON
-                            mrsSYOHN(intI, "DKINS").Value = Me.mudtSYOHN_SET(int格納No3).decDKIN
-                            mrsSYOHN(intI, "UKINS").Value = Me.mudtSYOHN_SET(int格納No3).decUKIN
+                            mrsSYOHN(intI, "JAN").Value = Me.mudtSYOHN_SET(intI).lngCD
+                            mrsSYOHN(intI, "SYOHNNM").Value = Me.mudtSYOHN_SET(intI).strSYOHNNM
+                            mrsSYOHN(intI, "BUMON").Value = Me.mudtSYOHN_SET(intI).intBUMON
+                            mrsSYOHN(intI, "DKINS").Value = Me.mudtSYOHN_SET(intI).decDKIN
+                            mrsSYOHN(intI, "UKINS").Value = Me.mudtSYOHN_SET(intI).decUKIN
                         End If
                     Next
                 End If
@@ -2267,7 +2253,6 @@ e_Ret:
 
     Private Sub mrsSYOHN_LeaveCell(ByVal sender As Object, ByVal e As GrapeCity.Win.ElTabelle.MLeaveCellEventArgs) Handles mrsSYOHN.LeaveCell
 
-        Dim intI As Integer
         Dim intReset As Integer = mrsSYOHN.ActiveMRowIndex
         Dim 商品検索 As Long
         Dim blnRet As Boolean
@@ -2307,7 +2292,7 @@ e_Ret:
                     ' A failed or refused lookup keeps the cursor in the JAN cell.
                     e.Cancel = True
                     'Added 2014-09-23 機種変更に伴うGRID変更対応 identify by 20140923
-                    If ((mrsSYOHN.MaxMRows > 1)) Then
+                    If mrsSYOHN.MaxMRows > 1 Then
                         ' A lookup that failed leaves name "" and zeros in the row (see fnc商品検索).
                         ' When such a blank row is not the only row, adding further rows is
                         ' switched off.
@@ -2342,9 +2327,6 @@ e_Ret:
     ''' </summary>
     Private Function fnc商品検索(ByVal lngJAN As Long, ByVal sender As Object) As Boolean
         Dim blnRet As Boolean = False
-        Dim intI As Integer
-        Dim intCd1 As Integer
-        Dim strCtName As String = mrsSYOHN.ActiveCellKey
         Dim intSet_Row As Integer = mrsSYOHN.ActiveMRowIndex
         Dim int適用時間 As Integer
         Dim int適用戻時間 As Integer
@@ -2420,8 +2402,6 @@ e_Ret:
     ''' department and price cells of the active row.
     ''' </summary>
     Private Function fncCheage_Quest() As Boolean
-        Dim iSet_Row As Integer
-        iSet_Row = mrsSYOHN.MaxMRows
         Dim iNow_Row As Integer
         Dim MString_Titel As String
         Dim str処理確認 As System.Windows.Forms.DialogResult
@@ -2505,11 +2485,9 @@ e_Ret:
         Dim strMsg As String
         Dim strMsgTitel As String
         Dim str処理確認 As System.Windows.Forms.DialogResult
-        Dim intWork As Integer
         Dim blnBitO As Boolean
         Dim blnRet As Boolean
         strMsg = ""
-        intWork = 0
 
         '実行確認
         If gblnIni実行chk = True Then
@@ -2812,16 +2790,13 @@ e_Ret:
     Private Sub SubSyohn_Data_Get()
         Dim intSet_Row As Integer
         Dim intI As Integer
-        Dim intJ As Integer = 0
         Dim intMaxRow As Integer
-        Dim strSyohn_CD As String
 
         intMaxRow = mrsSYOHN.MaxMRows
 
         '格納パラメーターのクリア
         ReDim mudt格納(-1)
 
-        strSyohn_CD = "JAN"
         intSet_Row = 0
 
         For intI = 0 To intMaxRow - 1
@@ -2838,7 +2813,7 @@ e_Ret:
 
                 mudt格納(intSet_Row).mintTenpo = gintM_Tenpo
                 mudt格納(intSet_Row).mintMIX = gintM_Cd
-                mudt格納(intSet_Row).mlngJAN = CLng(mrsSYOHN(intI, strSyohn_CD).Text)
+                mudt格納(intSet_Row).mlngJAN = CLng(mrsSYOHN(intI, "JAN").Text)
 
             End If
 
